@@ -23,9 +23,9 @@ Public Class SnakeForm
 
         SnakeNotifyIcon.Icon = My.Resources.Resources.Snake
 
-        force = Double.Parse(forceBox.Text)
-        ' Maps the force onto the track bar: 0.7 * 100 / 1.0 gives position 70. Double.Parse
-        ' follows the current culture's decimal separator.
+        force = Double.Parse(forceBox.Text.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
+        ' Maps the force onto the track bar: 0.7 * 100 / 1.0 gives position 70. The designer's
+        ' text has a decimal comma, so it is read the same way in every culture.
         forceBar.Value = force * forceBar.Maximum / forceMax
         SelectionPoints.Clear()
         PDialog = New InPointsDialog(Me)
@@ -162,10 +162,10 @@ Public Class SnakeForm
 
         If Not filename = "" Then
             Dim TempImage As New Bitmap(filename)
-            ' Graphics.FromImage cannot draw onto indexed formats. Every non-24bpp image is
-            ' therefore redrawn into a 24bpp bitmap.
-            If TempImage.PixelFormat <> Imaging.PixelFormat.Format24bppRgb Then
-                Dim NewConvertedImage As New Bitmap(TempImage.Width, TempImage.Height, System.Drawing.Imaging.PixelFormat.Format24bppRgb)
+            ' Graphics.FromImage cannot draw onto indexed formats, and Mono's PictureBox shows no
+            ' 24bpp image. Every other image is therefore redrawn into a 32bpp ARGB bitmap.
+            If TempImage.PixelFormat <> Imaging.PixelFormat.Format32bppArgb Then
+                Dim NewConvertedImage As New Bitmap(TempImage.Width, TempImage.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                 Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(NewConvertedImage)
                 Dim pal As System.Drawing.Imaging.ColorPalette = TempImage.Palette
                 ' Each palette entry becomes a gray level equal to its index. Palettes with no
