@@ -231,7 +231,7 @@ Public Class SnakeForm
 
 
     Private Sub ReloadButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReloadButton.Click
-        SnakeBox.Image = InitImage
+        If InitImage IsNot Nothing Then SnakeBox.Image = New Bitmap(InitImage)
         ClearButton_Click(Me, New System.EventArgs)
 
     End Sub
