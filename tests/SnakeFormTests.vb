@@ -17,8 +17,8 @@ Public Class SnakeFormTests
         Return GetType(SnakeForm).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance)
     End Function
 
-    Private Shared Function Image(ByVal size As Integer) As Bitmap
-        Dim bmp As New Bitmap(size, size)
+    Private Shared Function DiscImage() As Bitmap
+        Dim bmp As New Bitmap(176, 176)
         Using g As Graphics = Graphics.FromImage(bmp)
             g.Clear(Color.Black)
             g.FillEllipse(Brushes.White, 58, 58, 60, 60)
@@ -98,7 +98,7 @@ Public Class SnakeFormTests
 
     <Fact>
     Public Sub ActiveContourSettlesOnTheDiscEdge()
-        Using form As SnakeForm = DiscForm(Image(176))
+        Using form As SnakeForm = DiscForm(DiscImage())
             form.SnakeButton.PerformClick()
             Dim red As List(Of Point) = RedPixels(form.SnakeBox.Image)
             Assert.True(red.Count > 100)
@@ -110,7 +110,7 @@ Public Class SnakeFormTests
 
     <Fact>
     Public Sub ActiveContourStopsAtPointsOutOfBounds()
-        Using form As SnakeForm = DiscForm(New Bitmap(Image(176), 100, 100))
+        Using form As SnakeForm = DiscForm(New Bitmap(DiscImage(), 100, 100))
             ' The out-of-bounds message box is closed as soon as it shows.
             Dim closer As New Windows.Forms.Timer With {.Interval = 200}
             AddHandler closer.Tick, Sub()
@@ -127,7 +127,7 @@ Public Class SnakeFormTests
 
     <Fact>
     Public Sub ReloadShowsTheImageAsOpened()
-        Dim opened As Bitmap = Image(176)
+        Dim opened As Bitmap = DiscImage()
         Using form As SnakeForm = DiscForm(New Bitmap(opened))
             form.SnakeButton.PerformClick()
             form.ReloadButton.PerformClick()
