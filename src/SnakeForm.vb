@@ -134,6 +134,8 @@ Public Class SnakeForm
         Next
 
         boxGraphics.DrawImage(newBitmap2, 0, 0)
+        boxGraphics.Dispose()
+        newBitmap2.Dispose()
         SnakeBox.Refresh()
 
     End Sub
@@ -150,30 +152,23 @@ Public Class SnakeForm
 
     Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOpen.Click
 
-        ' Points from the previous image are dropped before another image is loaded.
-        ClearButton_Click(Me, New System.EventArgs)
         Dim filename As String = ""
         openFD.Title = "Select an image file to open."
         With openFD
             .Filter = "Image files(*.bmp *.jpg *.png)|*.bmp; *.jpg; *.png"
         End With
-        openFD.ShowDialog()
-        filename = openFD.FileName
+        If openFD.ShowDialog() = Windows.Forms.DialogResult.OK Then filename = openFD.FileName
 
         If Not filename = "" Then
+            ' Points from the previous image are dropped before another image is loaded.
+            ClearButton_Click(Me, New System.EventArgs)
+            Dim OldImage As Image = SnakeBox.Image
             Dim TempImage As New Bitmap(filename)
             ' Graphics.FromImage cannot draw onto indexed formats, and Mono's PictureBox shows no
             ' 24bpp image. Every other image is therefore redrawn into a 32bpp ARGB bitmap.
             If TempImage.PixelFormat <> Imaging.PixelFormat.Format32bppArgb Then
                 Dim NewConvertedImage As New Bitmap(TempImage.Width, TempImage.Height, System.Drawing.Imaging.PixelFormat.Format32bppArgb)
                 Dim g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(NewConvertedImage)
-                Dim pal As System.Drawing.Imaging.ColorPalette = TempImage.Palette
-                ' Each palette entry becomes a gray level equal to its index. Palettes with no
-                ' entries are left unchanged.
-                For b As Integer = 0 To pal.Entries.Length - 1
-                    pal.Entries(b) = Color.FromArgb(b, b, b)
-                Next
-                If pal.Entries.Length > 0 Then TempImage.Palette = pal
                 ' These settings copy pixels one-to-one, with no blending, smoothing or
                 ' resampling.
                 g.CompositingMode = Drawing2D.CompositingMode.SourceCopy
@@ -189,6 +184,8 @@ Public Class SnakeForm
             Else
                 SnakeBox.Image = TempImage
             End If
+            If OldImage IsNot Nothing Then OldImage.Dispose()
+            If InitImage IsNot Nothing Then InitImage.Dispose()
             InitImage = New Bitmap(SnakeBox.Image)
             SnakeBox.Refresh()
         End If
@@ -200,8 +197,7 @@ Public Class SnakeForm
         With saveFD
             .Filter = "Image files(*.png)|*.png"
         End With
-        saveFD.ShowDialog()
-        filename = saveFD.FileName
+        If saveFD.ShowDialog() = Windows.Forms.DialogResult.OK Then filename = saveFD.FileName
         If Not filename = "" Then
             SnakeBox.Image.Save(filename, Imaging.ImageFormat.Png)
         End If

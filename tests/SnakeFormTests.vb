@@ -54,6 +54,24 @@ Public Class SnakeFormTests
         Return red
     End Function
 
+    ' Answers each file dialog that shows while the timer runs with its Open or Save button, or
+    ' closes each dialog as Cancel does.
+    Private Shared Function Answering(ByVal accept As Boolean) As Windows.Forms.Timer
+        Dim answer As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub()
+                                    For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
+                                        Dim dialog As Form = Application.OpenForms(i)
+                                        If TypeOf dialog Is SnakeForm Then Continue For
+                                        If Not accept Then dialog.Close()
+                                        For Each button As Control In dialog.Controls
+                                            If accept And (button.Text = "Open" Or button.Text = "Save") Then CType(button, Button).PerformClick()
+                                        Next
+                                    Next
+                                End Sub
+        answer.Start()
+        Return answer
+    End Function
+
     <Fact>
     Public Sub OpensWithForcePointSevenInEveryCulture()
         Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
@@ -112,13 +130,7 @@ Public Class SnakeFormTests
     Public Sub ActiveContourStopsAtPointsOutOfBounds()
         Using form As SnakeForm = DiscForm(New Bitmap(DiscImage(), 100, 100))
             ' The out-of-bounds message box is closed as soon as it shows.
-            Dim closer As New Windows.Forms.Timer With {.Interval = 200}
-            AddHandler closer.Tick, Sub()
-                                        For i As Integer = Application.OpenForms.Count - 1 To 0 Step -1
-                                            If Not TypeOf Application.OpenForms(i) Is SnakeForm Then Application.OpenForms(i).Close()
-                                        Next
-                                    End Sub
-            closer.Start()
+            Dim closer As Windows.Forms.Timer = Answering(False)
             form.SnakeButton.PerformClick()
             closer.Stop()
             Assert.Empty(RedPixels(form.SnakeBox.Image))
@@ -141,6 +153,57 @@ Public Class SnakeFormTests
                     Assert.Equal(opened.GetPixel(x, y), shown.GetPixel(x, y))
                 Next
             Next
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub OpenShowsPaletteColoursAndCancelKeepsTheWork()
+        ' A 1-bit image whose palette puts white at index 0, the index of every pixel.
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "snake-1bit.png")
+        Using bw As New Bitmap(20, 10, Imaging.PixelFormat.Format1bppIndexed)
+            Dim pal As Imaging.ColorPalette = bw.Palette
+            pal.Entries(0) = Color.White
+            pal.Entries(1) = Color.Black
+            bw.Palette = pal
+            bw.Save(path, Imaging.ImageFormat.Png)
+        End Using
+        Using form As New SnakeForm()
+            form.Show()
+            form.SelectionPoints.Add(New Point(1, 1))
+            form.openFD.FileName = path
+            Dim answer As Windows.Forms.Timer = Answering(True)
+            form.mnuOpen.PerformClick()
+            answer.Stop()
+            Dim opened As Bitmap = form.SnakeBox.Image
+            Assert.Equal(Color.White.ToArgb(), opened.GetPixel(5, 5).ToArgb())
+            Assert.Empty(form.SelectionPoints)
+            form.SelectionPoints.Add(New Point(1, 1))
+            answer = Answering(False)
+            form.mnuOpen.PerformClick()
+            answer.Stop()
+            Assert.Same(opened, form.SnakeBox.Image)
+            Assert.Single(form.SelectionPoints)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub SaveWritesTheResultAndCancelWritesNothing()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "snake-saved.png")
+        IO.File.Delete(path)
+        Using form As SnakeForm = DiscForm(DiscImage())
+            form.SnakeButton.PerformClick()
+            form.saveFD.FileName = path
+            Dim answer As Windows.Forms.Timer = Answering(True)
+            form.mnuSave.PerformClick()
+            answer.Stop()
+            Using saved As New Bitmap(path)
+                Assert.Equal(RedPixels(form.SnakeBox.Image), RedPixels(saved))
+            End Using
+            IO.File.Delete(path)
+            answer = Answering(False)
+            form.mnuSave.PerformClick()
+            answer.Stop()
+            Assert.False(IO.File.Exists(path))
         End Using
     End Sub
 
