@@ -72,6 +72,14 @@ Public Class SnakeFormTests
         Return answer
     End Function
 
+    ' A file for the file dialogs, in a folder of its own that nothing else writes to: with /tmp
+    ' shown, a click on the dialog's Save button was seen to block under Mono.
+    Private Shared Function DialogFile(ByVal name As String) As String
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "snake-tests")
+        IO.Directory.CreateDirectory(folder)
+        Return IO.Path.Combine(folder, name)
+    End Function
+
     <Fact>
     Public Sub OpensWithForcePointSevenInEveryCulture()
         Dim culture As Globalization.CultureInfo = Thread.CurrentThread.CurrentCulture
@@ -159,7 +167,7 @@ Public Class SnakeFormTests
     <Fact>
     Public Sub OpenShowsPaletteColoursAndCancelKeepsTheWork()
         ' A 1-bit image whose palette puts white at index 0, the index of every pixel.
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "snake-1bit.png")
+        Dim path As String = DialogFile("1bit.png")
         Using bw As New Bitmap(20, 10, Imaging.PixelFormat.Format1bppIndexed)
             Dim pal As Imaging.ColorPalette = bw.Palette
             pal.Entries(0) = Color.White
@@ -188,7 +196,7 @@ Public Class SnakeFormTests
 
     <Fact>
     Public Sub SaveWritesTheResultAndCancelWritesNothing()
-        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "snake-saved.png")
+        Dim path As String = DialogFile("saved.png")
         IO.File.Delete(path)
         Using form As SnakeForm = DiscForm(DiscImage())
             form.SnakeButton.PerformClick()
