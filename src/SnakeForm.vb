@@ -32,7 +32,7 @@ Public Class SnakeForm
 
     End Sub
 
-    Private Sub PictureBox1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SnakeBox.MouseDown
+    Private Sub SnakeBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SnakeBox.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             SelectionPoints.Add(e.Location)
         ElseIf e.Button = Windows.Forms.MouseButtons.Right Then
@@ -52,7 +52,7 @@ Public Class SnakeForm
         SnakeBox.Refresh()
     End Sub
 
-    Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SnakeBox.Paint
+    Private Sub SnakeBox_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SnakeBox.Paint
         If SelectionPoints.Count = 1 Then
             e.Graphics.FillRectangle(System.Drawing.Brushes.Red, SelectionPoints(0).X, SelectionPoints(0).Y, 1, 1)
         ElseIf SelectionPoints.Count > 1 Then
@@ -63,7 +63,7 @@ Public Class SnakeForm
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SnakeButton.Click
+    Private Sub SnakeButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SnakeButton.Click
         Dim i As Integer, j As Integer, p As Integer, x As Integer, y As Integer
         ' With no points there is nothing to fit, so the native call is never made.
         If SelectionPoints.Count = 0 Then Exit Sub
@@ -118,7 +118,7 @@ Public Class SnakeForm
         SnakeNotifyIcon.ShowBalloonTip(3000, Nothing, "Snake ended!", ToolTipIcon.None)
 
         ' SnakeBox uses AutoSize, so its size matches the image it shows.
-        Dim newBitmap2 As Bitmap = New Bitmap(SnakeBox.Width, SnakeBox.Height, Imaging.PixelFormat.Format32bppArgb)
+        Dim outBitmap As Bitmap = New Bitmap(SnakeBox.Width, SnakeBox.Height, Imaging.PixelFormat.Format32bppArgb)
         ' The result is drawn onto the displayed image itself. InitImage keeps a separate copy.
         Dim boxGraphics As Graphics = Graphics.FromImage(SnakeBox.Image)
 
@@ -129,18 +129,18 @@ Public Class SnakeForm
                 p = 3 * (Eikona_Height * y + x)
                 ' Alpha and red both come from p + 2, green from p + 1 and blue from p.
                 ' Color.FromArgb throws if any value is outside 0 to 255.
-                newBitmap2.SetPixel(y, x, Color.FromArgb(outimage(p + 2), outimage(p + 2), outimage(p + 1), outimage(p)))
+                outBitmap.SetPixel(y, x, Color.FromArgb(outimage(p + 2), outimage(p + 2), outimage(p + 1), outimage(p)))
             Next
         Next
 
-        boxGraphics.DrawImage(newBitmap2, 0, 0)
+        boxGraphics.DrawImage(outBitmap, 0, 0)
         boxGraphics.Dispose()
-        newBitmap2.Dispose()
+        outBitmap.Dispose()
         SnakeBox.Refresh()
 
     End Sub
 
-    Private Sub ratMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SnakeBox.MouseMove
+    Private Sub SnakeBox_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SnakeBox.MouseMove
         ToolStripStatusLabel2.Text = e.Location.ToString
 
     End Sub
@@ -226,7 +226,7 @@ Public Class SnakeForm
     End Sub
 
 
-    Private Sub ReloadButton_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReloadButton.Click
+    Private Sub ReloadButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ReloadButton.Click
         If InitImage IsNot Nothing Then SnakeBox.Image = New Bitmap(InitImage)
         ClearButton_Click(Me, New System.EventArgs)
 
