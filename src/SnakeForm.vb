@@ -58,7 +58,7 @@ Public Class SnakeForm
         ElseIf SelectionPoints.Count > 1 Then
             ' DrawPolygon closes the outline back to the first point, matching the closed contour
             ' sent to the library.
-            e.Graphics.DrawPolygon(Pens.Red, SelectionPoints.toarray())
+            e.Graphics.DrawPolygon(Pens.Red, SelectionPoints.ToArray())
         End If
 
     End Sub
@@ -78,7 +78,7 @@ Public Class SnakeForm
         Dim Eikona As New List(Of Integer)
         For i = 0 To SnakeBox.Image.Width - 1
             For j = 0 To SnakeBox.Image.Height - 1
-                Eikona.Add(CType(CType(SnakeBox.Image(), Bitmap).GetPixel(i, j).R, Int32))
+                Eikona.Add(CType(SnakeBox.Image, Bitmap).GetPixel(i, j).R)
             Next
         Next
 
