@@ -103,13 +103,13 @@ Public Class SnakeForm
         ' Points are validated before the native call, which receives the coordinates exactly as
         ' given.
         If Not check_points() Then
-            MsgBox("Some of the entered points are out of bounds." + Chr(13) + _
-                    "Please change the values taking into account that the X value " + Chr(13) + _
+            MsgBox("Some of the entered points are out of bounds." + vbCr + _
+                    "Please change the values taking into account that the X value " + vbCr + _
                     "must be less than the width of the image [" + Eikona_Width.ToString() + "px] and the Y value must be less than the height of the image [" + Eikona_Height.ToString() + "px].", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
         Me.Cursor = System.Windows.Forms.Cursors.AppStarting
-        SnakeNotifyIcon.ShowBalloonTip(3000, Nothing, "Snake started." + Chr(13) + "This might take sometime...", ToolTipIcon.None)
+        SnakeNotifyIcon.ShowBalloonTip(3000, Nothing, "Snake started." + vbCr + "This might take sometime...", ToolTipIcon.None)
 
         ' This call runs on the UI thread and blocks it until the native routine returns.
         Snake(inp(0), Eikona_Height, Eikona_Width, selpts(0), SelectionPoints.Count, outimage(0), res, force)
